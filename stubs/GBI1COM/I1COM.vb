@@ -26,10 +26,11 @@ Public Class I1COM
     ''' </summary>
     Public Function VoidCheque(ByVal xml As String) As String
         Dim request As XElement = XElement.Parse(xml).Element("VoidRequest")
+        Dim docID As String = request.Element("DocID").Value
         Dim cheques As XDocument = LoadCheques()
-        Dim cheque As XElement = cheques.Root.Elements().FirstOrDefault(Function(c) c.@DocID = request.Element("DocID").Value)
+        Dim cheque As XElement = cheques.Root.Elements().FirstOrDefault(Function(c) c.@DocID = docID)
         If cheque Is Nothing Then
-            Return Answer("VoidResponse", 2, "Chèque inconnu : " & request.Element("DocID").Value)
+            Return Answer("VoidResponse", 2, "Chèque inconnu : " & docID)
         ElseIf cheque.@State = "Void" Then
             Return Answer("VoidResponse", 3, "Chèque déjà annulé")
         ElseIf CDec(cheque.Attribute("GrossAmount")) <> Decimal.Parse(request.Element("GrossAmount").Value, Globalization.CultureInfo.InvariantCulture) Then
