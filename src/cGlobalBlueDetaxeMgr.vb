@@ -12,30 +12,33 @@ Public Class cGlobalBlueDetaxeMgr
     Public Overrides Function ProcessDetaxe(idTicket As Integer) As Boolean
         Dim path As String = Environment.CurrentDirectory
         ' The provider client runs with the provider install folder as the working directory.
-        ' The previous directory is put back once IssueCheque returns.
+        ' The previous directory is put back once IssueCheque returns or throws.
         Environment.CurrentDirectory = I1Folder
+        Dim docCheque As XDocument
+        Try
+            Dim doc As XDocument = XDocument.Parse("<?xml version='1.0' encoding='utf-8' ?><Message><ChequeRequest><ChequeDetails></ChequeDetails></ChequeRequest></Message>")
 
-        Dim doc As XDocument = XDocument.Parse("<?xml version='1.0' encoding='utf-8' ?><Message><ChequeRequest><ChequeDetails></ChequeDetails></ChequeRequest></Message>")
+            Dim details As XElement = doc.Elements("Message").Elements("ChequeRequest").Elements("ChequeDetails").ElementAtOrDefault(0)
+            Using DC As New dcTicketDataContext(Syvoza.slConnect.defs.gDBConfigMgr.cxString)
+                ' Unit amount is line total over quantity, e.g. 30 / 3 = 10. The description is
+                ' cut to 50 characters.
+                details.Add(<Amounts>
+                                    <%= From lt In DC.TicketLigne Where lt.idTicket = idTicket Select <DetailedAmount>
+                                                                                                          <%= <ProductCode><%= lt.idArticle %></ProductCode> %>
+                                                                                                          <%= <GrossAmount><%= FormatAmount(lt.pVente) %></GrossAmount> %>
+                                                                                                          <%= <UnitGrossAmount><%= FormatAmount(lt.pVente / lt.quantite) %></UnitGrossAmount> %>
+                                                                                                          <%= <VATRate><%= FormatAmount(lt.TVA) %></VATRate> %>
+                                                                                                          <%= <Quantity><%= CInt(lt.quantite) %></Quantity> %>
+                                                                                                          <%= <GoodDescription><%= Left(String.Concat(lt.Article.Model.nom, " ", lt.Article.Model.SousCategorie.Categorie.nom, " ", lt.Article.couleur.nom), 50) %></GoodDescription> %>
+                                                                                                      </DetailedAmount> %>
+                                </Amounts>)
+            End Using
 
-        Dim details As XElement = doc.Elements("Message").Elements("ChequeRequest").Elements("ChequeDetails").ElementAtOrDefault(0)
-        Using DC As New dcTicketDataContext(Syvoza.slConnect.defs.gDBConfigMgr.cxString)
-            ' Unit amount is line total over quantity, e.g. 30 / 3 = 10. The description is
-            ' cut to 50 characters.
-            details.Add(<Amounts>
-                                <%= From lt In DC.TicketLigne Where lt.idTicket = idTicket Select <DetailedAmount>
-                                                                                                      <%= <ProductCode><%= lt.idArticle %></ProductCode> %>
-                                                                                                      <%= <GrossAmount><%= FormatAmount(lt.pVente) %></GrossAmount> %>
-                                                                                                      <%= <UnitGrossAmount><%= FormatAmount(lt.pVente / lt.quantite) %></UnitGrossAmount> %>
-                                                                                                      <%= <VATRate><%= FormatAmount(lt.TVA) %></VATRate> %>
-                                                                                                      <%= <Quantity><%= CInt(lt.quantite) %></Quantity> %>
-                                                                                                      <%= <GoodDescription><%= Left(String.Concat(lt.Article.Model.nom, " ", lt.Article.Model.SousCategorie.Categorie.nom, " ", lt.Article.couleur.nom), 50) %></GoodDescription> %>
-                                                                                                  </DetailedAmount> %>
-                            </Amounts>)
-        End Using
-
-        'cheque
-        Dim docCheque As XDocument = XDocument.Parse(New GBI1COM.I1COM().IssueCheque(doc.ToString()))
-        Environment.CurrentDirectory = path
+            'cheque
+            docCheque = XDocument.Parse(New GBI1COM.I1COM().IssueCheque(doc.ToString()))
+        Finally
+            Environment.CurrentDirectory = path
+        End Try
 
         ' A missing ResponseCode element makes this conversion throw instead of returning
         ' zero.
@@ -44,9 +47,7 @@ Public Class cGlobalBlueDetaxeMgr
             CancelDetaxeStatus(idTicket)
             ' Code -1000 still clears the refund status but shows the cashier no message.
             If response <> -1000 Then
-                ' ToString keeps the element tags, so the cashier sees the markup as well as
-                ' the text.
-                Dim msg As String = docCheque.Descendants("ChequeResponse").Elements("ResponseMessage").ElementAtOrDefault(0).ToString()
+                Dim msg As String = CStr(docCheque.Descendants("ChequeResponse").Elements("ResponseMessage").ElementAtOrDefault(0))
 
                 Show("Une erreur s'est produite lors de l'enregistrement de la détaxe", "Code de l'erreur: " & response, "Message: " & msg, "Détaxe Global Blue")
             End If
@@ -66,16 +67,18 @@ Public Class cGlobalBlueDetaxeMgr
 
         Dim path As String = Environment.CurrentDirectory
         Environment.CurrentDirectory = I1Folder
-
-
-        Dim doc As String
-        doc = String.Format("<?xml version='1.0' encoding='utf-8' ?><Message><VoidRequest><GrossAmount>{0}</GrossAmount><DocID>{1}</DocID></VoidRequest></Message>", FormatAmount(GetVtAmount(idTicket)), GetDetaxeInfo(idTicket))
-        Dim xmlDoc As XDocument = XDocument.Parse(New GBI1COM.I1COM().VoidCheque(doc))
-        Environment.CurrentDirectory = path
+        Dim xmlDoc As XDocument
+        Try
+            Dim doc As String
+            doc = String.Format("<?xml version='1.0' encoding='utf-8' ?><Message><VoidRequest><GrossAmount>{0}</GrossAmount><DocID>{1}</DocID></VoidRequest></Message>", FormatAmount(GetVtAmount(idTicket)), GetDetaxeInfo(idTicket))
+            xmlDoc = XDocument.Parse(New GBI1COM.I1COM().VoidCheque(doc))
+        Finally
+            Environment.CurrentDirectory = path
+        End Try
         Dim response As Integer = CInt(xmlDoc.Descendants("VoidResponse").Elements("ResponseCode").ElementAtOrDefault(0))
 
         If response <> 0 Then
-            Dim msg As String = xmlDoc.Descendants("VoidResponse").Elements("ResponseMessage").ElementAtOrDefault(0).ToString()
+            Dim msg As String = CStr(xmlDoc.Descendants("VoidResponse").Elements("ResponseMessage").ElementAtOrDefault(0))
             Show("Une erreur s'est produite lors de l'annulation de la détaxe", "Code de l'erreur: " & response, "Message: " & msg, "Détaxe Global Blue")
 
             Return Nothing
@@ -125,6 +128,7 @@ Public Class cGlobalBlueDetaxeMgr
         ' CodeBase is a file URI. Removing the scheme prefix leaves a local path whose folder
         ' is the install folder.
         Dim binPath As String = CStr(key.GetValue("CodeBase")).Replace("file:///", "")
+        key.Close()
         Dim fi As New FileInfo(binPath)
 
         Return fi.Directory.ToString()

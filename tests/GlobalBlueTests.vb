@@ -25,7 +25,7 @@ Public Class GlobalBlueTests
 
     <Fact>
     Public Sub ProcessDetaxe_Refused_ResetsTheRefundStatusAndShowsTheMessage()
-        Assert.Contains("Message: <ResponseMessage>La demande ne contient aucun article</ResponseMessage>", Refused(Function() manager.ProcessDetaxe(2)))
+        Assert.Contains("Message: La demande ne contient aucun article", Refused(Function() manager.ProcessDetaxe(2)))
         Assert.Equal("0|", Ticket(2))
     End Sub
 
@@ -41,7 +41,7 @@ Public Class GlobalBlueTests
     Public Sub CancelDetaxe_WrongDocID_ShowsTheMessageAndKeepsTheDocID()
         manager.ProcessDetaxe(1)
         Query("UPDATE Ticket SET refDetaxe = 'GB999999'")
-        Assert.Contains("Message: <ResponseMessage>Chèque inconnu : GB999999</ResponseMessage>", Refused(Function() manager.CancelDetaxe(1)))
+        Assert.Contains("Message: Chèque inconnu : GB999999", Refused(Function() manager.CancelDetaxe(1)))
         Assert.Equal("1|GB999999", Ticket(1))
     End Sub
 
