@@ -18,7 +18,7 @@ Public Class cEuroFreeShoppingDetaxeMgr
                                         "</ChequeRequest>" & _
                                         "</Message>")
         ' The template above always contains this node, so the result is never Nothing.
-        Dim xChequeDetails As XElement = (From p In xc.Elements("Message").Elements("ChequeRequest").Elements("ChequeDetails")).ElementAtOrDefault(0)
+        Dim xChequeDetails As XElement = xc.Elements("Message").Elements("ChequeRequest").Elements("ChequeDetails").ElementAtOrDefault(0)
 
         Using tdc As New dcTicketDataContext(Syvoza.slConnect.defs.gDBConfigMgr.cxString)
             ' The XElement constructor enumerates the query at once, so it runs while the data
